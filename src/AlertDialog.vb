@@ -1,0 +1,132 @@
+Option Compare Text
+
+Friend NotInheritable Class AlertDialog
+    Friend Message As String = Nothing
+    Friend Caption As String = RemoteDesktopPlus._RemoteDesktopPlus.aep
+    Friend Icon As System.Windows.Forms.MessageBoxIcon = MessageBoxIcon.Error
+    Friend Details As String = Nothing
+    Friend TextStyle As ItemFormatter.ItemFormatStyle = ItemFormatter.ItemFormatStyle.Texto
+    Friend TextOptions As String = Nothing
+    Friend ActionId As Integer
+    Friend HelpLink As String
+    Friend RememberChoice As Boolean
+    Friend Function Show(owner As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
+        Dim messageText As String = ItemFormatter.iv(Me.Message, Me.TextStyle, Me.TextOptions, 0)
+        Dim detailText As String = ItemFormatter.iv(Me.Details, Me.TextStyle, Me.TextOptions, 0)
+        ' Text is logged only when ActionId is positive and rh is set. Details are logged on their
+        ' own line after the message, with one substring replaced.
+        If Me.ActionId > 0 AndAlso MyProjectHost.GetForms.xc.mo.rh Then
+            MyProjectHost.GetForms.xc.mo.rm.Add(messageText)
+            If detailText <> Nothing Then
+                MyProjectHost.GetForms.xc.mo.rm.Add(detailText.Replace(StringResources.abq(-425362901), StringResources.abq(-425375299)))
+            End If
+        End If
+        If MyProjectHost.GetForms.xf.Visible Then
+            MyProjectHost.GetForms.xf.Close()
+        End If
+        Dim result As Integer
+        Dim failed As Boolean
+        ' When rg is set, neither the toast nor the message box is shown. Result then stays 0, so
+        ' Show returns DialogResult.None.
+        If ToastNotification.zg AndAlso Not MyProjectHost.GetForms.xc.mo.rg Then
+            Dim toast As New ToastNotification
+            toast.zg(ToastNotification.ToastOption.Modal)
+            toast.zh(ToastNotification.ToastBehavior.App)
+            toast.zh(True)
+            ' Message must be set before Show, because EndsWith is called on it directly. This
+            ' test decides whether the alert is a question and is repeated for the message box.
+            If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.abq(-425393430)) Then
+                toast.zg(ToastNotification.ToastOption.YesNo)
+                toast.zg(7)
+                toast.zh(ToastNotification.ToastBehavior.Default)
+            ElseIf Me.Icon = MessageBoxIcon.Information Then
+                toast.zh(ToastNotification.ToastBehavior.Info)
+            ElseIf Me.Icon = MessageBoxIcon.None Then
+                toast.zg(LocalizedResources.AppIcon)
+            End If
+            If Me.RememberChoice Then toast.zg(ToastNotification.ToastOption.BoxEx)
+            ' The trailing periods are trimmed only when details follow and the pattern matches
+            ' the message at most once.
+            If detailText <> Nothing AndAlso System.Text.RegularExpressions.Regex.Matches(messageText, StringResources.abq(-425393438)).Count <= 1 Then
+                toast.zh(messageText.TrimEnd("."c))
+            Else
+                toast.zh(messageText)
+            End If
+            toast.zg(Me.Caption)
+            toast.zi(detailText)
+            toast.zg(True)
+            toast.zj(Me.HelpLink)
+            toast.zg(AddressOf Me.OnToastAction)
+            Try
+                Dim handle As System.IntPtr
+                ' The owner's handle is used only if some form is open. Otherwise the toast gets a
+                ' zero handle.
+                If System.Windows.Forms.Application.OpenForms.Count >= 1 AndAlso Not owner Is Nothing Then
+                    handle = owner.Handle
+                Else
+                    If System.Windows.Forms.Screen.AllScreens.Count > 1 Then
+                        ' Only windows of this process whose title matches either pattern are
+                        ' passed to ue, with the X of the screen from LayoutHelper.ty and the Y of
+                        ' xf.
+                        For Each windowHandle As System.IntPtr In ConnectionMonitor.kj
+                            Dim windowTitle As New System.Text.StringBuilder(String.Empty, 256)
+                            IconLoader.ue(windowHandle, windowTitle, 256)
+                            If windowTitle.ToString Like StringResources.abq(-425393635) Or windowTitle.ToString Like StringResources.abq(-425393604) Then
+                                Dim processId As Integer
+                                IconLoader.ue(windowHandle, processId)
+                                If processId = System.Diagnostics.Process.GetCurrentProcess.Id Then
+                                    Dim targetScreen As System.Windows.Forms.Screen = LayoutHelper.ty
+                                    IconLoader.ue(windowHandle, CType(0, System.IntPtr), targetScreen.Bounds.Location.X, MyProjectHost.GetForms.xf.Location.Y, 0, 0, 0)
+                                End If
+                            End If
+                        Next
+                    End If
+                    'A veces genera un error con el control modal si el parámetro hndl no es el de un Form existente. La excepción
+                    'impide que se continue con el método y se muestre el MessageBox.
+                    handle = System.IntPtr.Zero
+                End If
+                result = toast.zg(handle)
+            Catch
+                failed = True
+            End Try
+            toast = Nothing
+        End If
+        ' The message box is the fallback both when toasts are unavailable and when showing the
+        ' toast threw.
+        If Not ToastNotification.zg OrElse failed Then
+            If Not MyProjectHost.GetForms.xc.mo.rg Then
+                'No mostrar interfaz en modo VMI.
+                Dim buttons As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1
+                If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.abq(-425393430)) Then
+                    ' A question here returns OK or Cancel, not Yes or No, and Cancel is the
+                    ' default button.
+                    buttons = MessageBoxButtons.OKCancel : defaultButton = MessageBoxDefaultButton.Button2
+                End If
+                result = System.Windows.Forms.MessageBox.Show(messageText & If(detailText <> Nothing, System.Environment.NewLine & detailText, Nothing), _
+                                                    ItemFormatter.iv(Me.Caption, Me.TextStyle, Me.TextOptions, 0),
+                                                    buttons, Me.Icon, defaultButton)
+            End If
+        End If
+        ' agf runs whether or not anything was shown and whatever the answer was.
+        If Me.RememberChoice Then
+            RemoteDesktopPlus._RemoteDesktopPlus.agf(Me.ActionId)
+        End If
+        Return CType(result, System.Windows.Forms.DialogResult)
+    End Function
+    Private Function OnToastAction(sender As HandleHolder, e As ConfigState, data As Object) As Boolean
+        Dim actionData As ConfigState = e
+        ' Only Comando actions whose Title2 passes the iv check are run, through the shell.
+        If actionData.Setting2 = ToastNotification.ToastAction.Comando AndAlso ItemFormatter.iv(actionData.Title2, StringResources.abq(-425393632), False) Then
+            System.Windows.Forms.SendKeys.SendWait(StringResources.abq(-425393579))
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo With {.FileName = actionData.Title2, .UseShellExecute = True})
+        End If
+        actionData = Nothing
+        ' This always returns False.
+        Return False
+    End Function
+#Region "Constructor"
+    Public Sub New()
+
+    End Sub
+#End Region
+End Class

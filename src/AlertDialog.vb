@@ -2,7 +2,7 @@ Option Compare Text
 
 Friend NotInheritable Class AlertDialog
     Friend Message As String = Nothing
-    Friend Caption As String = RemoteDesktopPlus._RemoteDesktopPlus.aep
+    Friend Caption As String = RemoteDesktopPlus._RemoteDesktopPlus.ApplicationTitle
     Friend Icon As System.Windows.Forms.MessageBoxIcon = MessageBoxIcon.Error
     Friend Details As String = Nothing
     Friend TextStyle As ItemFormatter.ItemFormatStyle = ItemFormatter.ItemFormatStyle.Texto
@@ -11,31 +11,31 @@ Friend NotInheritable Class AlertDialog
     Friend HelpLink As String
     Friend RememberChoice As Boolean
     Friend Function Show(owner As System.Windows.Forms.Form) As System.Windows.Forms.DialogResult
-        Dim messageText As String = ItemFormatter.iv(Me.Message, Me.TextStyle, Me.TextOptions, 0)
-        Dim detailText As String = ItemFormatter.iv(Me.Details, Me.TextStyle, Me.TextOptions, 0)
-        ' Text is logged only when ActionId is positive and rh is set. Details are logged on their
+        Dim messageText As String = ItemFormatter.Format(Me.Message, Me.TextStyle, Me.TextOptions, 0)
+        Dim detailText As String = ItemFormatter.Format(Me.Details, Me.TextStyle, Me.TextOptions, 0)
+        ' Text is logged only when ActionId is positive and LoggingEnabled is set. Details are logged on their
         ' own line after the message, with one substring replaced.
-        If Me.ActionId > 0 AndAlso MyProjectHost.GetForms.xc.mo.rh Then
-            MyProjectHost.GetForms.xc.mo.rm.Add(messageText)
+        If Me.ActionId > 0 AndAlso My.Forms.MainForm.Profile.LoggingEnabled Then
+            My.Forms.MainForm.Profile.RegistryLog.Add(messageText)
             If detailText <> Nothing Then
-                MyProjectHost.GetForms.xc.mo.rm.Add(detailText.Replace(StringResources.abq(-425362901), StringResources.abq(-425375299)))
+                My.Forms.MainForm.Profile.RegistryLog.Add(detailText.Replace(StringResources.GetString(-425362901), StringResources.GetString(-425375299)))
             End If
         End If
-        If MyProjectHost.GetForms.xf.Visible Then
-            MyProjectHost.GetForms.xf.Close()
+        If My.Forms.WaitDialog.Visible Then
+            My.Forms.WaitDialog.Close()
         End If
         Dim result As Integer
         Dim failed As Boolean
-        ' When rg is set, neither the toast nor the message box is shown. Result then stays 0, so
+        ' When StartHidden is set, neither the toast nor the message box is shown. Result then stays 0, so
         ' Show returns DialogResult.None.
-        If ToastNotification.zg AndAlso Not MyProjectHost.GetForms.xc.mo.rg Then
+        If ToastNotification.zg AndAlso Not My.Forms.MainForm.Profile.StartHidden Then
             Dim toast As New ToastNotification
             toast.zg(ToastNotification.ToastOption.Modal)
             toast.zh(ToastNotification.ToastBehavior.App)
             toast.zh(True)
             ' Message must be set before Show, because EndsWith is called on it directly. This
             ' test decides whether the alert is a question and is repeated for the message box.
-            If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.abq(-425393430)) Then
+            If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.GetString(-425393430)) Then
                 toast.zg(ToastNotification.ToastOption.YesNo)
                 toast.zg(7)
                 toast.zh(ToastNotification.ToastBehavior.Default)
@@ -47,7 +47,7 @@ Friend NotInheritable Class AlertDialog
             If Me.RememberChoice Then toast.zg(ToastNotification.ToastOption.BoxEx)
             ' The trailing periods are trimmed only when details follow and the pattern matches
             ' the message at most once.
-            If detailText <> Nothing AndAlso System.Text.RegularExpressions.Regex.Matches(messageText, StringResources.abq(-425393438)).Count <= 1 Then
+            If detailText <> Nothing AndAlso System.Text.RegularExpressions.Regex.Matches(messageText, StringResources.GetString(-425393438)).Count <= 1 Then
                 toast.zh(messageText.TrimEnd("."c))
             Else
                 toast.zh(messageText)
@@ -67,16 +67,16 @@ Friend NotInheritable Class AlertDialog
                     If System.Windows.Forms.Screen.AllScreens.Count > 1 Then
                         ' Only windows of this process whose title matches either pattern are
                         ' passed to ue, with the X of the screen from LayoutHelper.ty and the Y of
-                        ' xf.
+                        ' WaitDialog.
                         For Each windowHandle As System.IntPtr In ConnectionMonitor.kj
                             Dim windowTitle As New System.Text.StringBuilder(String.Empty, 256)
                             IconLoader.ue(windowHandle, windowTitle, 256)
-                            If windowTitle.ToString Like StringResources.abq(-425393635) Or windowTitle.ToString Like StringResources.abq(-425393604) Then
+                            If windowTitle.ToString Like StringResources.GetString(-425393635) Or windowTitle.ToString Like StringResources.GetString(-425393604) Then
                                 Dim processId As Integer
                                 IconLoader.ue(windowHandle, processId)
                                 If processId = System.Diagnostics.Process.GetCurrentProcess.Id Then
                                     Dim targetScreen As System.Windows.Forms.Screen = LayoutHelper.ty
-                                    IconLoader.ue(windowHandle, CType(0, System.IntPtr), targetScreen.Bounds.Location.X, MyProjectHost.GetForms.xf.Location.Y, 0, 0, 0)
+                                    IconLoader.ue(windowHandle, CType(0, System.IntPtr), targetScreen.Bounds.Location.X, My.Forms.WaitDialog.Location.Y, 0, 0, 0)
                                 End If
                             End If
                         Next
@@ -94,30 +94,30 @@ Friend NotInheritable Class AlertDialog
         ' The message box is the fallback both when toasts are unavailable and when showing the
         ' toast threw.
         If Not ToastNotification.zg OrElse failed Then
-            If Not MyProjectHost.GetForms.xc.mo.rg Then
+            If Not My.Forms.MainForm.Profile.StartHidden Then
                 'No mostrar interfaz en modo VMI.
                 Dim buttons As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1
-                If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.abq(-425393430)) Then
+                If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.GetString(-425393430)) Then
                     ' A question here returns OK or Cancel, not Yes or No, and Cancel is the
                     ' default button.
                     buttons = MessageBoxButtons.OKCancel : defaultButton = MessageBoxDefaultButton.Button2
                 End If
                 result = System.Windows.Forms.MessageBox.Show(messageText & If(detailText <> Nothing, System.Environment.NewLine & detailText, Nothing), _
-                                                    ItemFormatter.iv(Me.Caption, Me.TextStyle, Me.TextOptions, 0),
+                                                    ItemFormatter.Format(Me.Caption, Me.TextStyle, Me.TextOptions, 0),
                                                     buttons, Me.Icon, defaultButton)
             End If
         End If
-        ' agf runs whether or not anything was shown and whatever the answer was.
+        ' ExitApplication runs whether or not anything was shown and whatever the answer was.
         If Me.RememberChoice Then
-            RemoteDesktopPlus._RemoteDesktopPlus.agf(Me.ActionId)
+            RemoteDesktopPlus._RemoteDesktopPlus.ExitApplication(Me.ActionId)
         End If
         Return CType(result, System.Windows.Forms.DialogResult)
     End Function
     Private Function OnToastAction(sender As HandleHolder, e As ConfigState, data As Object) As Boolean
         Dim actionData As ConfigState = e
-        ' Only Comando actions whose Title2 passes the iv check are run, through the shell.
-        If actionData.Setting2 = ToastNotification.ToastAction.Comando AndAlso ItemFormatter.iv(actionData.Title2, StringResources.abq(-425393632), False) Then
-            System.Windows.Forms.SendKeys.SendWait(StringResources.abq(-425393579))
+        ' Only Comando actions whose Title2 passes the IsMatch check are run, through the shell.
+        If actionData.Setting2 = ToastNotification.ToastAction.Comando AndAlso ItemFormatter.IsMatch(actionData.Title2, StringResources.GetString(-425393632), False) Then
+            System.Windows.Forms.SendKeys.SendWait(StringResources.GetString(-425393579))
             System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo With {.FileName = actionData.Title2, .UseShellExecute = True})
         End If
         actionData = Nothing

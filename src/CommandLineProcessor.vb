@@ -408,7 +408,7 @@ Friend Module CommandLineProcessor
                             End If
                             ' A missing log location only raises an alert. Logging is still
                             ' enabled below.
-                            If FileUtils.ResolveFilePath(My.Forms.MainForm.Profile.LogFilePath) = FileUtils.PathCheckResult.NotFound Then
+                            If FileUtils.ResolveFilePath(My.Forms.MainForm.Profile.LogFilePath) = FileUtils.PathCheckResult.Invalid Then
                                 _RemoteDesktopPlus.AlertBox = New AlertDialog
                                 With _RemoteDesktopPlus.AlertBox
                                     .Message = StringResources.GetString(-425364605)
@@ -588,7 +588,7 @@ Friend Module CommandLineProcessor
     End Sub
 
     Private Sub ReportConflict(ByVal firstSwitch As String, ByVal secondSwitch As String)
-        Notifier.Show(String.Format(ItemFormatter.FormatText(StringResources.GetString(-425365295), ItemFormatter.ItemFormatStyle.Markup, Nothing, 0), firstSwitch, secondSwitch), Nothing)
+        Notifier.Show(String.Format(ItemFormatter.Format(StringResources.GetString(-425365295), ItemFormatter.ItemFormatStyle.Markup, Nothing, 0), firstSwitch, secondSwitch), Nothing)
     End Sub
 
     ''' <summary>
@@ -660,7 +660,7 @@ Friend Module CommandLineProcessor
                                 Dim filePath As String = Regex.Replace(arg, StringResources.GetString(-425365405), String.Empty, RegexOptions.IgnoreCase)
                                 ExpandPath(filePath)
                                 Select Case FileUtils.ResolveFilePath(filePath)
-                                    Case FileUtils.PathCheckResult.NotFound
+                                    Case FileUtils.PathCheckResult.Invalid
                                         _RemoteDesktopPlus.AlertBox = New AlertDialog
                                         With _RemoteDesktopPlus.AlertBox
                                             .Message = StringResources.GetString(-425363569)
@@ -668,7 +668,7 @@ Friend Module CommandLineProcessor
                                             .RememberChoice = True
                                             .Show(Nothing)
                                         End With
-                                    Case FileUtils.PathCheckResult.Resolved
+                                    Case FileUtils.PathCheckResult.Missing
                                         _RemoteDesktopPlus.AlertBox = New AlertDialog
                                         With _RemoteDesktopPlus.AlertBox
                                             .Message = StringResources.GetString(-425367088)

@@ -45,7 +45,7 @@ Module DriveSelection
                 _AcitveListbox.Add(laufwerk)
             Next
             ' The all-drives entry is appended after the real drives, so it is listed last.
-            _AcitveListbox.Add(New DriveEntry With {.Letter = ItemFormatter.Format("CheckAllDrives", ItemFormatStyle.None, Nothing, 0), .TypeName = "CheckAllDrives", .DisplayName = StringResources.GetText(-425362818)})
+            _AcitveListbox.Add(New DriveEntry With {.Letter = ItemFormatter.Format("CheckAllDrives", ItemFormatStyle.None, Nothing, 0), .TypeName = "CheckAllDrives", .DisplayName = StringResources.GetString(-425362818)})
         ElseIf _ActiveVersion >= 6 Then
             For Each _MydriveAktive As IO.DriveInfo In My.Computer.FileSystem.Drives
                 Dim laufwerk As New DriveEntry
@@ -54,15 +54,15 @@ Module DriveSelection
                 laufwerk.DisplayName = Left(_MydriveAktive.Name, 2)
                 _AcitveListbox.Add(laufwerk)
             Next
-            _AcitveListbox.Add(New DriveEntry With {.Letter = ItemFormatter.Format("CheckAllDrives", ItemFormatStyle.None, Nothing, 0), .TypeName = "CheckAllDrives", .DisplayName = StringResources.GetText(-425362818)})
+            _AcitveListbox.Add(New DriveEntry With {.Letter = ItemFormatter.Format("CheckAllDrives", ItemFormatStyle.None, Nothing, 0), .TypeName = "CheckAllDrives", .DisplayName = StringResources.GetString(-425362818)})
         Else
-            _AcitveListbox.Add(New DriveEntry With {.Letter = "1-Default", .TypeName = StringResources.GetText(-425363051), .DisplayName = "2-Default"})
+            _AcitveListbox.Add(New DriveEntry With {.Letter = "1-Default", .TypeName = StringResources.GetString(-425363051), .DisplayName = "2-Default"})
         End If
         _AcitveListbox = Nothing
 
         ' A value found in machine scope replaces the saved setting, forces custom mode and
         ' disables the list so the user cannot change it.
-        Dim _Adddefaultneu As String = CommandLineProcessor.LookupInstallPath(StringResources.GetText(-425363057), Nothing, ConfigScope.LocalMachine)
+        Dim _Adddefaultneu As String = CommandLineProcessor.LookupInstallPath(StringResources.GetString(-425363057), Nothing, ConfigScope.LocalMachine)
         If _Adddefaultneu <> Nothing Then
             My.Forms.MainForm.Profile.DriveSetting = _Adddefaultneu
             My.Forms.MainForm.Profile.Mode = DriveMode.Custom
@@ -84,7 +84,7 @@ Module DriveSelection
                         Case "DrivePlusAddPushButton"
                             AddMatchingDrives("DrivePlusAddPushButton")
                         Case "driveexplorer"
-                            AddMatchingDrives(StringResources.GetText(-425362947))
+                            AddMatchingDrives(StringResources.GetString(-425362947))
                         Case "2-Default"
                             ' The default marker discards everything selected so far and ends
                             ' parsing.

@@ -44,8 +44,8 @@ Friend NotInheritable Class ProfileDialog
 
     Private Sub OkButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton2.Click
 
-        RemoteDesktopPlus._RemoteDesktopPlus.CurrentAlert = New AlertDialog
-        With RemoteDesktopPlus._RemoteDesktopPlus.CurrentAlert
+        RemoteDesktopPlus._RemoteDesktopPlus.AlertBox = New AlertDialog
+        With RemoteDesktopPlus._RemoteDesktopPlus.AlertBox
 
             .Message = Nothing
             .TextStyle = ItemFormatter.ItemFormatStyle.Dialog

@@ -36,7 +36,7 @@ Friend NotInheritable Class SecurePasswordTextBox
         Set(ByVal value As String)
             ' Null Nichts
             If value = Nothing Then
-                MyBase.Text = StringResources.GetText(-425393376)
+                MyBase.Text = StringResources.GetString(-425393376)
             Else
                 MyBase.Text = value
             End If

@@ -31,8 +31,9 @@ Module FileUtils
                 Try
                     Dim spt() As String = Split(path, ":", -1, CompareMethod.Text)
                     ' This rebuilds the path from the upper-cased drive letter, resolving again
-                    ' after each colon-separated part. Any failure keeps the plain full path.
-                    truepath = Left(.GetDriveInfo(path).Name.ToUpper, 1)
+                    ' after each colon-separated part. A path without a colon has no drive letter
+                    ' and is kept, as is the plain full path on any failure.
+                    If spt.Length > 1 Then truepath = Left(.GetDriveInfo(path).Name.ToUpper, 1)
                     For i As Integer = 1 To spt.Length - 1
                         truepath = truepath & ":"c & spt(i)
                         truepath = .GetFileInfo(truepath.ToString).FullName()

@@ -406,7 +406,7 @@ Friend Module CommandLineProcessor
                             Else
                                 .Profile.LogFilePath = Regex.Replace(_RemoteDesktopPlus.ExecutablePath, StringResources.GetString(-425364582), StringResources.GetString(-425364586), RegexOptions.IgnoreCase)
                             End If
-                            ' A missing log location only raises an alert. Logging is still
+                            ' An ill-formed log location only raises an alert. Logging is still
                             ' enabled below.
                             If FileUtils.ResolveFilePath(My.Forms.MainForm.Profile.LogFilePath) = FileUtils.PathCheckResult.Invalid Then
                                 _RemoteDesktopPlus.AlertBox = New AlertDialog

@@ -44,12 +44,21 @@ Public Class CommandLineTests
     <InlineData("-425366298-425373006-425367176-425373909", False, 87)>
     <InlineData("'a""b'", True, 87)>
     <InlineData("-425377494missing.txt", True, 2)>
-    <InlineData("remotedesktopplus:?-425366298", True, 87)>
     <InlineData("-425376967", True, 0)>
     Public Sub StartEndsWithTheExitCodeOfItsAlert(ByVal arguments As String, ByVal dismiss As Boolean, ByVal exitCode As Integer)
-        ' Unknown switch, missing value, unbalanced quotes, missing argument file, a URI start
-        ' (its switch gets the URI prefix and is unknown), and the usage window.
+        ' Unknown switch, missing value, unbalanced quotes, missing argument file, and the usage
+        ' window.
         Assert.Equal(exitCode, RunProgram(arguments, dismiss))
+    End Sub
+
+    <Fact>
+    Public Sub UriOfTheOwnSchemeIsReadAsUriArguments()
+        ' An empty query gives no argument and the program keeps running; another scheme is an
+        ' unknown switch.
+        Assert.Equal(-1, RunProgram("remotedesktopplus:?", False, 5))
+        Assert.Equal(87, RunProgram("elsewhere:?", True))
+        LoadArgumentFile("-425367513", True)
+        Assert.Equal({"-425375864-425367513"}, My.Forms.MainForm.Profile.Arguments)
     End Sub
 
     <Fact>

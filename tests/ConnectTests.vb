@@ -24,10 +24,10 @@ Public Class ConnectTests
     End Function
 
     ''' <summary>
-    ''' Runs Connect; once the wait dialog's Cancel shows, onWaiting gets the dialog, and after
-    ''' 30 seconds Cancel is clicked whatever happened.
+    ''' Runs connect; while the wait dialog's Cancel shows, onWaiting runs, and after 30 seconds
+    ''' Cancel is clicked whatever happened.
     ''' </summary>
-    Private Shared Sub ConnectAndWatch(ByVal onWaiting As Action)
+    Private Shared Sub ConnectAndWatch(ByVal connect As Action, ByVal onWaiting As Action)
         Dim started As Date = Now
         Using watcher As New Timer With {.Interval = 200}
             AddHandler watcher.Tick, Sub(sender, e)
@@ -37,7 +37,7 @@ Public Class ConnectTests
                                          End If
                                      End Sub
             watcher.Start()
-            My.Forms.MainForm.Connect()
+            connect()
         End Using
     End Sub
 
@@ -51,7 +51,8 @@ Public Class ConnectTests
             .ServerTextBox.Text = server
         End With
         Dim client As Process = Nothing
-        ConnectAndWatch(Sub()
+        ConnectAndWatch(AddressOf My.Forms.MainForm.Connect,
+                        Sub()
                             client = FindClient(If(file <> "", file, server))
                             If client IsNot Nothing Then My.Forms.WaitDialog.CancelButton2.PerformClick()
                         End Sub)
@@ -63,9 +64,17 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
-    Public Sub AClientThatEndsClosesTheWaitDialog()
-        My.Forms.MainForm.ExecutableTextBox.Text = "/bin/true"
-        ConnectAndWatch(Nothing)
+    Public Sub ConnectModeOnConnectsOnceShownAndAClientThatEndsClosesTheWaitDialog()
+        Dim waited As Boolean
+        AddHandler My.Forms.WaitDialog.Shown, Sub(sender, e) waited = True
+        With My.Forms.MainForm
+            .ExecutableTextBox.Text = "/bin/true"
+            .ServerTextBox.Text = "server.example"
+            .SetConnectMode(DriveMode.On)
+            AddHandler .Shown, Sub(sender, e) My.Forms.MainForm.Close()
+        End With
+        ConnectAndWatch(Sub() Main({}), Nothing)
+        Assert.True(waited)
         Assert.False(ConnectionCancelled)
         Assert.False(My.Forms.WaitDialog.Visible)
     End Sub

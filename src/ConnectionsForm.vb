@@ -61,7 +61,7 @@ Friend NotInheritable Class ConnectionsForm
                     key.SetValue("User", dialog.UserBox2.Text)
                     key.SetValue("Password", ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(dialog.Password1Box2.Text), Nothing, DataProtectionScope.CurrentUser))
                     key.SetValue("AutoLogon", If(dialog.SecureCheckBox2.Checked, 1, 0))
-                    key.SetValue("Arguments", Join(New List(Of String)(My.Application.CommandLineArgs).ToArray(), " "))
+                    key.SetValue("Arguments", String.Join(" ", My.Application.CommandLineArgs))
                 End Using
             Else
                 SettingsKey.DeleteSubKeyTree(pendingName, False)

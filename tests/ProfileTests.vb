@@ -62,7 +62,7 @@ Public Class ProfileTests
         End Using
         ' The only profile becomes the default, though its box was not ticked.
         Assert.Equal("office", Preferences.GetDefaultProfile())
-        Assert.Equal(Join(New List(Of String)(Environment.GetCommandLineArgs()).GetRange(1, Environment.GetCommandLineArgs().Length - 1).ToArray(), " "), MainForm.LoadProfileArguments("office"))
+        Assert.Equal(String.Join(" ", New List(Of String)(Environment.GetCommandLineArgs()).GetRange(1, Environment.GetCommandLineArgs().Length - 1)), MainForm.LoadProfileArguments("office"))
         Assert.Equal("-425376867", MainForm.LoadProfileArguments("absent"))
     End Sub
 

@@ -9,7 +9,7 @@ Module PathResolver
     ''' </summary>
     Friend Function Resolve(ByVal path As String, ByVal mode As ResolveMode) As String
         path = Environment.ExpandEnvironmentVariables(path)
-        If IO.File.Exists(path) Then Return IO.Path.GetFullPath(path)
+        If FileUtils.ResolveFilePath(path) = FileUtils.PathCheckResult.Exists Then Return path
         Return Nothing
     End Function
 

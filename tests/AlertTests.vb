@@ -28,7 +28,7 @@ Public Class AlertTests
     Public Sub MessageBoxMakesQuestionsOkCancelWithCancelAsDefault(ByVal icon As MessageBoxIcon, ByVal message As String, ByVal enterGives As DialogResult)
         My.Forms.MainForm.Profile.StartHidden = False
         Dim shown As Boolean
-        Dim known As New List(Of String)(Xdotool("search --onlyvisible --name ^App$").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries))
+        Dim known As List(Of String) = VisibleProgramWindows()
         Dim answer As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() PressEnterInNewWindow(known, Function() shown))
         Dim result As DialogResult = New AlertDialog With {.Message = message, .Icon = icon, .Details = "details"}.Show(Nothing)
         shown = True

@@ -23,7 +23,7 @@ Friend Module TestSupport
         End Using
     End Function
 
-    Private Function VisibleProgramWindows() As List(Of String)
+    Friend Function VisibleProgramWindows() As List(Of String)
         Return New List(Of String)(Xdotool("search --onlyvisible --name ^App$").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 

@@ -98,9 +98,9 @@ Friend NotInheritable Class AlertDialog
                 'No mostrar interfaz en modo VMI.
                 Dim buttons As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1
                 If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.GetString(-425393430)) Then
-                    ' A question here returns OK or Cancel, not Yes or No, and Cancel is the
-                    ' default button.
-                    buttons = MessageBoxButtons.OKCancel : defaultButton = MessageBoxDefaultButton.Button2
+                    ' A question here returns Yes or No, as the toast does, and No is the default
+                    ' button.
+                    buttons = MessageBoxButtons.YesNo : defaultButton = MessageBoxDefaultButton.Button2
                 End If
                 result = System.Windows.Forms.MessageBox.Show(messageText & If(detailText <> Nothing, System.Environment.NewLine & detailText, Nothing), _
                                                     ItemFormatter.Format(Me.Caption, Me.TextStyle, Me.TextOptions, 0),

@@ -625,12 +625,12 @@ Friend Module CommandLineProcessor
                     If isUri Then
                         With arg
                             If .StartsWith(StringResources.GetString(-425377494)) Then
-                                arg = .Remove(0, 1).Insert(0, StringResources.GetString(-425365423))
+                                arg = arg.Remove(0, 1).Insert(0, StringResources.GetString(-425365423))
                             End If
                             If .ToLower.EndsWith(StringResources.GetString(-425365438)) Then
-                                arg = .Insert(0, StringResources.GetString(-425365377))
+                                arg = arg.Insert(0, StringResources.GetString(-425365377))
                             End If
-                            arg = .Insert(0, StringResources.GetString(-425375864))
+                            arg = arg.Insert(0, StringResources.GetString(-425375864))
                         End With
                     End If
                     ' The log gets the text with the original sequence restored.

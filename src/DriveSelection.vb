@@ -94,13 +94,14 @@ Module DriveSelection
                         Case "CheckAllDrives"
                             _AddNeueListeMit.Add(ItemFormatter.Format("CheckAllDrives", ItemFormatStyle.None, Nothing, 0))
                         Case Else
-                            ' A three-character part is added upper-cased only if it is not
-                            ' selected yet and some listed drive has exactly that letter.
+                            ' A three-character part, a drive name such as "d:\", adds its letter
+                            ' upper-cased only if it is not selected yet and some listed drive has
+                            ' that letter.
                             If _ASearch Like "???" Then
-                                If Not _AddNeueListeMit.Contains(_ASearch.ToUpper) Then
+                                If Not _AddNeueListeMit.Contains(Left(_ASearch.ToUpper, 2)) Then
                                     For Each drive As DriveEntry In My.Forms.MainForm.Profile.Drives
-                                        If drive.Letter = _ASearch Then
-                                            _AddNeueListeMit.Add(_ASearch.ToUpper)
+                                        If drive.Letter = Left(_ASearch, 2) Then
+                                            _AddNeueListeMit.Add(Left(_ASearch.ToUpper, 2))
                                         End If
                                     Next
                                 End If

@@ -22,10 +22,10 @@ Public Class AlertTests
     End Sub
 
     <Theory>
-    <InlineData(MessageBoxIcon.Question, "Go on?", DialogResult.Cancel)>
-    <InlineData(MessageBoxIcon.Error, "Stopped-425393430", DialogResult.Cancel)>
+    <InlineData(MessageBoxIcon.Question, "Go on?", DialogResult.No)>
+    <InlineData(MessageBoxIcon.Error, "Stopped-425393430", DialogResult.No)>
     <InlineData(MessageBoxIcon.Error, "Stopped.", DialogResult.OK)>
-    Public Sub MessageBoxMakesQuestionsOkCancelWithCancelAsDefault(ByVal icon As MessageBoxIcon, ByVal message As String, ByVal enterGives As DialogResult)
+    Public Sub MessageBoxMakesQuestionsYesNoWithNoAsDefault(ByVal icon As MessageBoxIcon, ByVal message As String, ByVal enterGives As DialogResult)
         My.Forms.MainForm.Profile.StartHidden = False
         Dim shown As Boolean
         Dim known As List(Of String) = VisibleProgramWindows()

@@ -58,7 +58,10 @@ Public Class CommandLineTests
         Assert.Equal(-1, RunProgram("remotedesktopplus:?", False, 5))
         Assert.Equal(87, RunProgram("elsewhere:?", True))
         LoadArgumentFile("-425367513", True)
-        Assert.Equal({"-425375864-425367513"}, My.Forms.MainForm.Profile.Arguments)
+        ' Each rewrite of a URI argument builds on the one before. The prefix is taken off as one
+        ' character; the stand-in's prefix is its digits, so only the sign goes.
+        LoadArgumentFile("-425377494a-425365438", True)
+        Assert.Equal({"-425375864-425367513", "-425375864-425365377-425365423425377494a-425365438"}, My.Forms.MainForm.Profile.Arguments)
     End Sub
 
     <Fact>

@@ -28,35 +28,35 @@ Friend NotInheritable Class AlertDialog
         Dim failed As Boolean
         ' When StartHidden is set, neither the toast nor the message box is shown. Result then stays 0, so
         ' Show returns DialogResult.None.
-        If ToastNotification.zg AndAlso Not My.Forms.MainForm.Profile.StartHidden Then
+        If ToastNotification.IsAvailable AndAlso Not My.Forms.MainForm.Profile.StartHidden Then
             Dim toast As New ToastNotification
-            toast.zg(ToastNotification.ToastOption.Modal)
-            toast.zh(ToastNotification.ToastBehavior.App)
-            toast.zh(True)
+            toast.SetButtons(ToastNotification.ToastOption.Modal)
+            toast.SetIcon(ToastNotification.ToastBehavior.App)
+            toast.SetAllowCancel(True)
             ' Message must be set before Show, because EndsWith is called on it directly. This
             ' test decides whether the alert is a question and is repeated for the message box.
             If Me.Icon = MessageBoxIcon.Question OrElse Me.Message.EndsWith(StringResources.GetString(-425393430)) Then
-                toast.zg(ToastNotification.ToastOption.YesNo)
-                toast.zg(7)
-                toast.zh(ToastNotification.ToastBehavior.Default)
+                toast.SetButtons(ToastNotification.ToastOption.YesNo)
+                toast.SetDefaultButton(DialogResult.No)
+                toast.SetIcon(ToastNotification.ToastBehavior.Default)
             ElseIf Me.Icon = MessageBoxIcon.Information Then
-                toast.zh(ToastNotification.ToastBehavior.Info)
+                toast.SetIcon(ToastNotification.ToastBehavior.Info)
             ElseIf Me.Icon = MessageBoxIcon.None Then
-                toast.zg(LocalizedResources.AppIcon)
+                toast.SetIcon(LocalizedResources.AppIcon)
             End If
-            If Me.RememberChoice Then toast.zg(ToastNotification.ToastOption.BoxEx)
+            If Me.RememberChoice Then toast.SetButtons(ToastNotification.ToastOption.BoxEx)
             ' The trailing periods are trimmed only when details follow and the pattern matches
             ' the message at most once.
             If detailText <> Nothing AndAlso System.Text.RegularExpressions.Regex.Matches(messageText, StringResources.GetString(-425393438)).Count <= 1 Then
-                toast.zh(messageText.TrimEnd("."c))
+                toast.SetMessage(messageText.TrimEnd("."c))
             Else
-                toast.zh(messageText)
+                toast.SetMessage(messageText)
             End If
-            toast.zg(Me.Caption)
-            toast.zi(detailText)
-            toast.zg(True)
-            toast.zj(Me.HelpLink)
-            toast.zg(AddressOf Me.OnToastAction)
+            toast.SetCaption(Me.Caption)
+            toast.SetDetails(detailText)
+            toast.SetLinksEnabled(True)
+            toast.SetHelpLink(Me.HelpLink)
+            toast.SetCallback(AddressOf Me.OnToastAction)
             Try
                 Dim handle As System.IntPtr
                 ' The owner's handle is used only if some form is open. Otherwise the toast gets a
@@ -85,7 +85,7 @@ Friend NotInheritable Class AlertDialog
                     'impide que se continue con el método y se muestre el MessageBox.
                     handle = System.IntPtr.Zero
                 End If
-                result = toast.zg(handle)
+                result = toast.Show(handle)
             Catch
                 failed = True
             End Try
@@ -93,7 +93,7 @@ Friend NotInheritable Class AlertDialog
         End If
         ' The message box is the fallback both when toasts are unavailable and when showing the
         ' toast threw.
-        If Not ToastNotification.zg OrElse failed Then
+        If Not ToastNotification.IsAvailable OrElse failed Then
             If Not My.Forms.MainForm.Profile.StartHidden Then
                 'No mostrar interfaz en modo VMI.
                 Dim buttons As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, defaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1

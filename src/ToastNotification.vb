@@ -78,20 +78,20 @@ Friend NotInheritable Class ToastNotification
     ''' <summary>
     ''' True only where the task dialog exists: Windows 6 and later.
     ''' </summary>
-    Friend Shared Function zg() As Boolean
+    Friend Shared Function IsAvailable() As Boolean
         Return OsChecker.IsSupported()
     End Function
 
-    Friend Sub zg(ByVal buttons As ToastOption)
+    Friend Sub SetButtons(ByVal buttons As ToastOption)
         _config.CommonButtons = buttons
     End Sub
 
-    Friend Sub zh(ByVal icon As ToastBehavior)
+    Friend Sub SetIcon(ByVal icon As ToastBehavior)
         _config.MainIcon = New IntPtr(icon)
         _config.Flags = _config.Flags And Not UseMainIconHandle
     End Sub
 
-    Friend Sub zg(ByVal icon As Icon)
+    Friend Sub SetIcon(ByVal icon As Icon)
         _config.MainIcon = icon.Handle
         _config.Flags = _config.Flags Or UseMainIconHandle
     End Sub
@@ -99,34 +99,34 @@ Friend NotInheritable Class ToastNotification
     ''' <summary>
     ''' Lets Escape and the close box end the dialog.
     ''' </summary>
-    Friend Sub zh(ByVal allowCancel As Boolean)
+    Friend Sub SetAllowCancel(ByVal allowCancel As Boolean)
         _config.Flags = If(allowCancel, _config.Flags Or AllowDialogCancellation, _config.Flags And Not AllowDialogCancellation)
     End Sub
 
     ''' <summary>
     ''' Lets the footer's link be clicked.
     ''' </summary>
-    Friend Sub zg(ByVal linksEnabled As Boolean)
+    Friend Sub SetLinksEnabled(ByVal linksEnabled As Boolean)
         _config.Flags = If(linksEnabled, _config.Flags Or EnableHyperlinks, _config.Flags And Not EnableHyperlinks)
     End Sub
 
-    Friend Sub zg(ByVal defaultButton As Integer)
+    Friend Sub SetDefaultButton(ByVal defaultButton As Integer)
         _config.DefaultButton = defaultButton
     End Sub
 
-    Friend Sub zg(ByVal caption As String)
+    Friend Sub SetCaption(ByVal caption As String)
         _config.WindowTitle = caption
     End Sub
 
-    Friend Sub zh(ByVal message As String)
+    Friend Sub SetMessage(ByVal message As String)
         _config.Content = message
     End Sub
 
-    Friend Sub zi(ByVal details As String)
+    Friend Sub SetDetails(ByVal details As String)
         _config.ExpandedInformation = details
     End Sub
 
-    Friend Sub zj(ByVal helpLink As String)
+    Friend Sub SetHelpLink(ByVal helpLink As String)
         If helpLink <> Nothing Then
             _config.Footer = "<a href=""" & helpLink & """>" & helpLink & "</a>"
         Else
@@ -134,14 +134,14 @@ Friend NotInheritable Class ToastNotification
         End If
     End Sub
 
-    Friend Sub zg(ByVal callback As ToastCallback)
+    Friend Sub SetCallback(ByVal callback As ToastCallback)
         _callback = callback
     End Sub
 
     ''' <summary>
     ''' Shows the dialog over the owner's handle and returns the button clicked (IDOK, IDYES, ...).
     ''' </summary>
-    Friend Function zg(ByVal ownerHandle As IntPtr) As Integer
+    Friend Function Show(ByVal ownerHandle As IntPtr) As Integer
         _config.Size = CUInt(Marshal.SizeOf(GetType(TaskDialogConfig)))
         _config.ParentHandle = ownerHandle
         _config.Callback = AddressOf OnNotification

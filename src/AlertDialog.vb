@@ -66,17 +66,17 @@ Friend NotInheritable Class AlertDialog
                 Else
                     If System.Windows.Forms.Screen.AllScreens.Count > 1 Then
                         ' Only windows of this process whose title matches either pattern are
-                        ' passed to ue, with the X of the screen from LayoutHelper.ty and the Y of
-                        ' WaitDialog.
-                        For Each windowHandle As System.IntPtr In ConnectionMonitor.kj
+                        ' moved by SetWindowPos to the X of the screen from LayoutHelper.TargetScreen
+                        ' and the Y of WaitDialog.
+                        For Each windowHandle As System.IntPtr In ConnectionMonitor.GetTopLevelWindows
                             Dim windowTitle As New System.Text.StringBuilder(String.Empty, 256)
-                            IconLoader.ue(windowHandle, windowTitle, 256)
+                            IconLoader.GetWindowText(windowHandle, windowTitle, 256)
                             If windowTitle.ToString Like StringResources.GetString(-425393635) Or windowTitle.ToString Like StringResources.GetString(-425393604) Then
                                 Dim processId As Integer
-                                IconLoader.ue(windowHandle, processId)
+                                IconLoader.GetWindowThreadProcessId(windowHandle, processId)
                                 If processId = System.Diagnostics.Process.GetCurrentProcess.Id Then
-                                    Dim targetScreen As System.Windows.Forms.Screen = LayoutHelper.ty
-                                    IconLoader.ue(windowHandle, CType(0, System.IntPtr), targetScreen.Bounds.Location.X, My.Forms.WaitDialog.Location.Y, 0, 0, 0)
+                                    Dim targetScreen As System.Windows.Forms.Screen = LayoutHelper.TargetScreen
+                                    IconLoader.SetWindowPos(windowHandle, System.IntPtr.Zero, targetScreen.Bounds.Location.X, My.Forms.WaitDialog.Location.Y, 0, 0, 0)
                                 End If
                             End If
                         Next

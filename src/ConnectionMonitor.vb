@@ -16,7 +16,7 @@ Module ConnectionMonitor
     ''' <summary>
     ''' The top-level windows.
     ''' </summary>
-    Friend Function kj() As List(Of IntPtr)
+    Friend Function GetTopLevelWindows() As List(Of IntPtr)
         Dim windows As New List(Of IntPtr)
         EnumWindows(Function(windowHandle, data)
                         windows.Add(windowHandle)

@@ -35,25 +35,16 @@ Friend NotInheritable Class IconLoader
     Friend Shared Function ExtractAssociatedIcon(ByVal instance As IntPtr, ByVal iconPath As Text.StringBuilder, ByRef iconIndex As Integer) As IntPtr
     End Function
 
-    ''' <summary>
-    ''' GetWindowText.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="GetWindowTextW", CharSet:=CharSet.Unicode)>
-    Friend Shared Function ue(ByVal windowHandle As IntPtr, ByVal text As Text.StringBuilder, ByVal maxCount As Integer) As Integer
+    <DllImport("user32.dll", CharSet:=CharSet.Unicode)>
+    Friend Shared Function GetWindowText(ByVal windowHandle As IntPtr, ByVal text As Text.StringBuilder, ByVal maxCount As Integer) As Integer
     End Function
 
-    ''' <summary>
-    ''' GetWindowThreadProcessId.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="GetWindowThreadProcessId")>
-    Friend Shared Function ue(ByVal windowHandle As IntPtr, ByRef processId As Integer) As Integer
+    <DllImport("user32.dll")>
+    Friend Shared Function GetWindowThreadProcessId(ByVal windowHandle As IntPtr, ByRef processId As Integer) As Integer
     End Function
 
-    ''' <summary>
-    ''' SetWindowPos.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="SetWindowPos")>
-    Friend Shared Function ue(ByVal windowHandle As IntPtr, ByVal insertAfter As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal flags As UInteger) As Boolean
+    <DllImport("user32.dll")>
+    Friend Shared Function SetWindowPos(ByVal windowHandle As IntPtr, ByVal insertAfter As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal flags As UInteger) As Boolean
     End Function
 
 End Class

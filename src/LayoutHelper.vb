@@ -13,7 +13,7 @@ Module LayoutHelper
     ''' <summary>
     ''' The screen chosen by Profile.MonitorIndex (from 1), else the primary screen.
     ''' </summary>
-    Friend Function ty() As Screen
+    Friend Function TargetScreen() As Screen
         Dim index As Integer = My.Forms.MainForm.Profile.MonitorIndex
         If index >= 1 AndAlso index <= Screen.AllScreens.Length Then
             Return Screen.AllScreens(index - 1)

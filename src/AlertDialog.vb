@@ -89,7 +89,6 @@ Friend NotInheritable Class AlertDialog
             Catch
                 failed = True
             End Try
-            toast = Nothing
         End If
         ' The message box is the fallback both when toasts are unavailable and when showing the
         ' toast threw.
@@ -114,13 +113,11 @@ Friend NotInheritable Class AlertDialog
         Return CType(result, System.Windows.Forms.DialogResult)
     End Function
     Private Function OnToastAction(sender As HandleHolder, e As ConfigState, data As Object) As Boolean
-        Dim actionData As ConfigState = e
-        ' Only Comando actions whose Title2 passes the IsMatch check are run, through the shell.
-        If actionData.Setting2 = ToastNotification.ToastAction.Comando AndAlso ItemFormatter.IsMatch(actionData.Title2, StringResources.GetString(-425393632), False) Then
+        ' Only Comando actions whose Link passes the IsMatch check are run, through the shell.
+        If e.Action = ToastNotification.ToastAction.Comando AndAlso ItemFormatter.IsMatch(e.Link, StringResources.GetString(-425393632), False) Then
             System.Windows.Forms.SendKeys.SendWait(StringResources.GetString(-425393579))
-            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo With {.FileName = actionData.Title2, .UseShellExecute = True})
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo With {.FileName = e.Link, .UseShellExecute = True})
         End If
-        actionData = Nothing
         ' This always returns False.
         Return False
     End Function

@@ -3,8 +3,8 @@
 ''' </summary>
 Friend NotInheritable Class ConfigState
 
-    Friend Property Setting2() As ToastNotification.ToastAction
+    Friend Property Action() As ToastNotification.ToastAction
     Friend Property Index2() As Integer
-    Friend Property Title2() As String
+    Friend Property Link() As String
 
 End Class

@@ -157,7 +157,7 @@ Friend NotInheritable Class ToastNotification
     ''' </summary>
     Private Function OnNotification(ByVal windowHandle As IntPtr, ByVal notification As UInteger, ByVal wParam As IntPtr, ByVal lParam As IntPtr, ByVal referenceData As IntPtr) As Integer
         If notification = ToastAction.Comando AndAlso _callback IsNot Nothing Then
-            Dim state As New ConfigState With {.Setting2 = ToastAction.Comando, .Title2 = Marshal.PtrToStringUni(lParam)}
+            Dim state As New ConfigState With {.Action = ToastAction.Comando, .Link = Marshal.PtrToStringUni(lParam)}
             Return If(_callback(New HandleHolder(windowHandle), state, Nothing), 1, 0)
         End If
         Return 0

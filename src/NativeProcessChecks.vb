@@ -12,25 +12,25 @@ Module NativeProcessChecks
 
         Try
 
-            Dim ppbi As IconLoader.ProcessBasicInformation = Nothing
+            Dim basicInformation As IconLoader.ProcessBasicInformation = Nothing
             Dim ProcessHandle As IntPtr = Process.GetCurrentProcess.Handle
-            Dim InformationClass As Integer = 0
-            Dim InformationLength As Integer = Marshal.SizeOf(ppbi)
+            Dim InformationClass As UInteger = 0
+            Dim InformationLength As Integer = Marshal.SizeOf(basicInformation)
             Dim ReturnLength As UInteger = 0
 
             ' Information class 0 fills the basic information record. Status 0 means success.
-            If IconLoader.NtQueryInformationProcess(ProcessHandle, CUInt(InformationClass), ppbi, InformationLength, ReturnLength) = 0 Then
+            If IconLoader.NtQueryInformationProcess(ProcessHandle, InformationClass, basicInformation, InformationLength, ReturnLength) = 0 Then
 
-                Using ParentProcess As Process = Process.GetProcessById(CInt(ppbi.InheritedFromUniqueProcessId))
+                Using ParentProcess As Process = Process.GetProcessById(CInt(basicInformation.InheritedFromUniqueProcessId))
 
                     If ParentProcess.ProcessName = StringResources.GetString(-425363145) OrElse _
                         Split(ParentProcess.MainModule.FileVersionInfo.InternalName, ".", -1, CompareMethod.Text)(0) = StringResources.GetString(-425363145) Then
 
                         ' Major version 6 or higher selects a different event name.
                         If Environment.OSVersion.Version.Major >= 6 Then
-                            CheckParentProcess(StringResources.GetString(-425363164))
+                            SignalEvent(StringResources.GetString(-425363164))
                         Else
-                            CheckParentProcess(StringResources.GetString(-425363134))
+                            SignalEvent(StringResources.GetString(-425363134))
                         End If
 
                         Return True
@@ -47,7 +47,7 @@ Module NativeProcessChecks
 
     End Function
 
-    Friend Sub CheckParentProcess(ByVal eventName As String)
+    Friend Sub SignalEvent(ByVal eventName As String)
 
         ' Access value 2 is EVENT_MODIFY_STATE, which SetEvent needs. If the event does not exist,
         ' nothing is signalled.

@@ -10,19 +10,19 @@ Friend Module CommandLineProcessor
     ''' checks options that conflict and shows all collected messages in one dialog.
     ''' </summary>
     Friend Sub ApplyArgument(ByVal value As String, ByVal switchWasFound As Boolean)
-        Dim r As New List(Of String)
+        Dim arguments As New List(Of String)
 
         ' Under VB rules a String compared to Nothing is also equal when empty, so an empty value
         ' replays every stored argument. The same holds for every setting = Nothing test below.
         If value = Nothing Then
             ' This is the profile's own list, not a copy. Nothing in the loop may add to or remove
             ' from Profile.Arguments, or For Each throws.
-            r = My.Forms.MainForm.Profile.Arguments
+            arguments = My.Forms.MainForm.Profile.Arguments
         Else
             ' A single switch is applied only if it really appears on the process command line.
             ' Otherwise none of the checks below run.
             If HasArgument(value, switchWasFound) Then
-                r.Add(value)
+                arguments.Add(value)
             Else
                 Exit Sub
             End If
@@ -30,7 +30,7 @@ Friend Module CommandLineProcessor
 
         With My.Forms.MainForm
             Dim pattern As String = StringResources.GetString(-425367070)
-            For Each cf As String In r
+            For Each cf As String In arguments
                 Dim m As Match = Regex.Match(cf, pattern, RegexOptions.IgnoreCase)
                 Dim CurSwitch As String = m.Groups(StringResources.GetString(-425373569)).Value
                 Dim setting As String = m.Groups(StringResources.GetString(-425367242)).Value
@@ -797,7 +797,7 @@ Friend Module CommandLineProcessor
             ElseIf rawText = StringResources.GetString(-425373178) OrElse rawText = StringResources.GetString(-425363728) OrElse rawText = StringResources.GetString(-425363732) OrElse rawText = StringResources.GetString(-425363738) Then
                 entryValue = StringResources.GetString(-425373178)
             Else
-                entryValue = CStr(rawValue)
+                entryValue = rawText
             End If
             Dim entry As String = keyName & StringResources.GetString(-425377362) & valueName & StringResources.GetString(-425363951) & CStr(rawValue)
             ' A debug notice is written only for entries not already in RegistryLog and only for

@@ -36,7 +36,7 @@ Module FileUtils
                     If spt.Length > 1 Then truepath = Left(.GetDriveInfo(path).Name.ToUpper, 1)
                     For i As Integer = 1 To spt.Length - 1
                         truepath = truepath & ":"c & spt(i)
-                        truepath = .GetFileInfo(truepath.ToString).FullName()
+                        truepath = .GetFileInfo(truepath).FullName()
                     Next
                 Catch
                 End Try

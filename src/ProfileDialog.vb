@@ -28,17 +28,13 @@ Friend NotInheritable Class ProfileDialog
 
     Private Sub Password_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Password1Box2.TextChanged, Password2Box2.TextChanged
 
-        Dim tb_Pass2 As SecurePasswordTextBox = Password2Box2
-
         ' Ordinal comparison treats case differences as a mismatch, which Option Compare Text
         ' would otherwise hide.
-        If String.CompareOrdinal(tb_Pass2.Text, Password1Box2.Text) <> 0 Then
-            tb_Pass2.BackColor = RemoteDesktopPlus._RemoteDesktopPlus.MismatchColor
+        If String.CompareOrdinal(Password2Box2.Text, Password1Box2.Text) <> 0 Then
+            Password2Box2.BackColor = RemoteDesktopPlus._RemoteDesktopPlus.MismatchColor
         Else
-            tb_Pass2.BackColor = SystemColors.Window
+            Password2Box2.BackColor = SystemColors.Window
         End If
-
-        tb_Pass2 = Nothing
 
     End Sub
 

@@ -30,12 +30,12 @@ Friend Module CommandLineProcessor
 
         With My.Forms.MainForm
             Dim pattern As String = StringResources.GetString(-425367070)
-            For Each cf As String In arguments
-                Dim m As Match = Regex.Match(cf, pattern, RegexOptions.IgnoreCase)
+            For Each arg As String In arguments
+                Dim m As Match = Regex.Match(arg, pattern, RegexOptions.IgnoreCase)
                 Dim CurSwitch As String = m.Groups(StringResources.GetString(-425373569)).Value
                 Dim setting As String = m.Groups(StringResources.GetString(-425367242)).Value
 
-                If setting = Nothing AndAlso cf.EndsWith(StringResources.GetString(-425373909)) Then
+                If setting = Nothing AndAlso arg.EndsWith(StringResources.GetString(-425373909)) Then
                     Notifier.Show(StringResources.GetString(-425367262), CurSwitch)
                 Else
                     ' Select Case True takes the first Case that is true, so the order of the
@@ -44,7 +44,7 @@ Friend Module CommandLineProcessor
                     Select Case True
                         ' Option Compare Text makes = and Like case-insensitive, but not
                         ' StartsWith. Hence the ToLower here and at the other prefix tests.
-                        Case cf.ToLower.StartsWith(StringResources.GetString(-425376976))
+                        Case arg.ToLower.StartsWith(StringResources.GetString(-425376976))
                             .Profile.SkipArguments = True
                             ' This leaves the whole Sub, so the later arguments, the cross-option
                             ' checks and the message dialog are all skipped.
@@ -88,8 +88,8 @@ Friend Module CommandLineProcessor
                                 .Profile.WorkingDirectory = Environment.GetEnvironmentVariable(StringResources.GetString(-425367388))
                             End If
 
-                        Case cf Like StringResources.GetString(-425367337), cf Like StringResources.GetString(-425367353)
-                            .Profile.SettingsFile = Regex.Replace(cf, StringResources.GetString(-425367306), String.Empty, RegexOptions.IgnoreCase)
+                        Case arg Like StringResources.GetString(-425367337), arg Like StringResources.GetString(-425367353)
+                            .Profile.SettingsFile = Regex.Replace(arg, StringResources.GetString(-425367306), String.Empty, RegexOptions.IgnoreCase)
                             ' A property passed ByRef is copied in and written back after the
                             ' call, so the expanded path ends up in SettingsFile.
                             ExpandPath(My.Forms.MainForm.Profile.SettingsFile)
@@ -105,21 +105,21 @@ Friend Module CommandLineProcessor
                         Case CurSwitch = StringResources.GetString(-425367538)
                             .Profile.ElevatedMode = True
 
-                        Case cf = StringResources.GetString(-425367493) OrElse cf = StringResources.GetString(-425367512)
+                        Case arg = StringResources.GetString(-425367493) OrElse arg = StringResources.GetString(-425367512)
                             .ConsoleCheckBox.Checked = True
 
-                        Case cf = StringResources.GetString(-425367513)
+                        Case arg = StringResources.GetString(-425367513)
                             .ReconnectCheckBox.Checked = True
                             .Profile.ReconnectMode = _RemoteDesktopPlus.DriveMode.On
 
-                        Case cf = StringResources.GetString(-425367465)
+                        Case arg = StringResources.GetString(-425367465)
                             .ReconnectCheckBox.Checked = False
                             .Profile.ReconnectMode = _RemoteDesktopPlus.DriveMode.Off
 
-                        Case cf = StringResources.GetString(-425367431)
+                        Case arg = StringResources.GetString(-425367431)
                             .Profile.ClipboardMode = _RemoteDesktopPlus.DriveMode.On
 
-                        Case cf = StringResources.GetString(-425367436)
+                        Case arg = StringResources.GetString(-425367436)
                             .Profile.ClipboardMode = _RemoteDesktopPlus.DriveMode.Off
 
                         Case CurSwitch = StringResources.GetString(-425367451)
@@ -130,14 +130,14 @@ Friend Module CommandLineProcessor
                                 .Profile.GatewayServer = StringResources.GetString(-425365613)
                             End If
 
-                        Case cf = StringResources.GetString(-425365621)
+                        Case arg = StringResources.GetString(-425365621)
                             .Profile.GatewayMode = _RemoteDesktopPlus.DriveMode.Off
 
-                        Case cf = StringResources.GetString(-425365573)
+                        Case arg = StringResources.GetString(-425365573)
                             .Profile.SpanMode = _RemoteDesktopPlus.DriveMode.On
                             .SpanCheckBox.Checked = True
 
-                        Case cf = StringResources.GetString(-425365590)
+                        Case arg = StringResources.GetString(-425365590)
                             .Profile.SpanMode = _RemoteDesktopPlus.DriveMode.Off
                             .SpanCheckBox.Checked = False
 
@@ -211,15 +211,15 @@ Friend Module CommandLineProcessor
                             End With
                             .ResolutionComboBox.SelectedIndex = 1
 
-                        Case cf = StringResources.GetString(-425365661)
+                        Case arg = StringResources.GetString(-425365661)
                             .Profile.Display.Mode = _RemoteDesktopPlus.ScreenSettings.ScreenMode.FullScreen
                             .ResolutionComboBox.SelectedIndex = 2
 
-                        Case cf = StringResources.GetString(-425365860) OrElse cf = StringResources.GetString(-425365865)
+                        Case arg = StringResources.GetString(-425365860) OrElse arg = StringResources.GetString(-425365865)
                             .Profile.Display.Mode = _RemoteDesktopPlus.ScreenSettings.ScreenMode.WorkArea
                             .ResolutionComboBox.SelectedIndex = 3
 
-                        Case CurSwitch = StringResources.GetString(-425365831) OrElse cf = StringResources.GetString(-425365847)
+                        Case CurSwitch = StringResources.GetString(-425365831) OrElse arg = StringResources.GetString(-425365847)
                             ' Below client version 6 the switch is silently ignored, with no
                             ' notice.
                             If _RemoteDesktopPlus.ClientVersion >= 6 Then
@@ -239,7 +239,7 @@ Friend Module CommandLineProcessor
 
                         Case ItemFormatter.IsMatch(CurSwitch, StringResources.GetString(-425365972), True)
                             If setting <> Nothing Then
-                                If cf.ToLower.StartsWith(StringResources.GetString(-425365931)) Then
+                                If arg.ToLower.StartsWith(StringResources.GetString(-425365931)) Then
                                     .Text = TextDecoder.Decode(setting)
                                 Else
                                     .Profile.WindowTitle = setting
@@ -257,7 +257,7 @@ Friend Module CommandLineProcessor
                                     If setArray.Length = 2 AndAlso IsNumeric(setArray(1)) Then
                                         setIconIndex = CInt(setArray(1))
                                     End If
-                                    If cf.ToLower.StartsWith(StringResources.GetString(-425365931)) Then
+                                    If arg.ToLower.StartsWith(StringResources.GetString(-425365931)) Then
                                         .TrayIconPath = setArray(0)
                                         ' The property is passed ByRef and gets the expanded path
                                         ' written back before it is used to load the icon.
@@ -271,10 +271,10 @@ Friend Module CommandLineProcessor
                                 End With
                             End If
 
-                        Case cf = StringResources.GetString(-425365912)
+                        Case arg = StringResources.GetString(-425365912)
                             .Profile.MinimizeOnConnect = True
 
-                        Case cf = StringResources.GetString(-425366119)
+                        Case arg = StringResources.GetString(-425366119)
                             .Profile.HideToolbar = True
 
                         Case CurSwitch = StringResources.GetString(-425366124)
@@ -296,7 +296,7 @@ Friend Module CommandLineProcessor
                             If _RemoteDesktopPlus.ClientVersion >= 7 Then
                                 ' The whole argument text is passed through unchanged, behind a
                                 ' separator.
-                                .Profile.ExtraSwitches.Append(StringResources.GetString(-425377127) & cf)
+                                .Profile.ExtraSwitches.Append(StringResources.GetString(-425377127) & arg)
                             End If
 
                         Case CurSwitch = StringResources.GetString(-425366108)
@@ -319,7 +319,7 @@ Friend Module CommandLineProcessor
                         Case ItemFormatter.IsMatch(CurSwitch, StringResources.GetString(-425366209), True)
                             If setting <> Nothing Then
                                 HistoryManager.Load(setting)
-                                If cf.ToLower.StartsWith(StringResources.GetString(-425366235)) Then
+                                If arg.ToLower.StartsWith(StringResources.GetString(-425366235)) Then
                                     .HistoryOnly = True
                                 End If
                             End If
@@ -358,7 +358,7 @@ Friend Module CommandLineProcessor
                                 _RemoteDesktopPlus.IdleTimeout = 1800
                             End If
 
-                        Case cf = StringResources.GetString(-425366356)
+                        Case arg = StringResources.GetString(-425366356)
                             .Profile.ExitAfterSession = True
 
                         Case CurSwitch = StringResources.GetString(-425366312)
@@ -372,13 +372,13 @@ Friend Module CommandLineProcessor
                                 .Profile.ReconnectDelay = 10
                             End If
 
-                        Case cf = StringResources.GetString(-425366298)
+                        Case arg = StringResources.GetString(-425366298)
                             .Profile.StartHidden = True
 
-                        Case cf = StringResources.GetString(-425366512)
+                        Case arg = StringResources.GetString(-425366512)
                             .Profile.StartInTray = True
 
-                        Case cf = StringResources.GetString(-425366518)
+                        Case arg = StringResources.GetString(-425366518)
                             .Profile.StartMinimized = True
 
                         Case CurSwitch = StringResources.GetString(-425366524)
@@ -419,27 +419,27 @@ Friend Module CommandLineProcessor
                             End If
                             .Profile.LoggingEnabled = True
 
-                        Case cf = StringResources.GetString(-425364536)
+                        Case arg = StringResources.GetString(-425364536)
                             .Profile.VerboseLogging = True
 
-                        Case cf = StringResources.GetString(-425364488)
+                        Case arg = StringResources.GetString(-425364488)
                             ' This depends on order: only a portable switch that came earlier in
                             ' the list blocks SaveSettings.
                             If Not .Profile.Portable Then
                                 My.Forms.MainForm.Profile.SaveSettings = True
                             End If
 
-                        Case cf = StringResources.GetString(-425377011)
+                        Case arg = StringResources.GetString(-425377011)
                             ' An explicit DPI setting made earlier is kept. Only an unset mode is
                             ' switched on.
                             If .Profile.DpiAwareMode = _RemoteDesktopPlus.DriveMode.NotSet AndAlso OsChecker.IsSupported() Then
                                 .Profile.DpiAwareMode = _RemoteDesktopPlus.DriveMode.On
                             End If
 
-                        Case cf = StringResources.GetString(-425364492)
+                        Case arg = StringResources.GetString(-425364492)
                             _RemoteDesktopPlus.ResetSettings()
 
-                        Case cf = StringResources.GetString(-425376967) OrElse cf = StringResources.GetString(-425364508)
+                        Case arg = StringResources.GetString(-425376967) OrElse arg = StringResources.GetString(-425364508)
                             .Profile.ErrorCount = -1
                             .Profile.ShowUsage = False
                             ' The usage dialog is modal and the application exits with code 0, so
@@ -448,15 +448,15 @@ Friend Module CommandLineProcessor
                             My.Forms.UsageForm.Dispose()
                             _RemoteDesktopPlus.ExitApplication(0)
 
-                        Case cf = StringResources.GetString(-425376977)
+                        Case arg = StringResources.GetString(-425376977)
                             .Profile.ShowUsage = True
 
-                        Case cf = StringResources.GetString(-425377135)
+                        Case arg = StringResources.GetString(-425377135)
                             .Profile.Portable = True
 
                         ' This Case exists so argument-file entries stored in Arguments do not
                         ' fall into Case Else as unknown switches.
-                        Case cf.StartsWith(StringResources.GetString(-425377494))
+                        Case arg.StartsWith(StringResources.GetString(-425377494))
                             'Argument files are read by LoadArgumentFile.
 
                         Case CurSwitch = StringResources.GetString(-425364720), CurSwitch = StringResources.GetString(-425364723)
@@ -467,12 +467,12 @@ Friend Module CommandLineProcessor
                             End If
 
                         Case Else
-                            If cf = StringResources.GetString(-425364674) Then
+                            If arg = StringResources.GetString(-425364674) Then
                                 If _RemoteDesktopPlus.ClientVersion >= 7.1 Then
-                                    .Profile.ExtraSwitches.Append(StringResources.GetString(-425377127) & cf)
+                                    .Profile.ExtraSwitches.Append(StringResources.GetString(-425377127) & arg)
                                 End If
                             Else
-                                Notifier.Show(StringResources.GetString(-425364697), cf)
+                                Notifier.Show(StringResources.GetString(-425364697), arg)
                             End If
                     End Select
                 End If
